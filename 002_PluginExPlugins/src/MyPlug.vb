@@ -18,7 +18,7 @@ Public Class MyPlug
 
     End Sub
     Public Overrides Sub OnLoad(ByVal sender As Object, ByVal e As Plugin.ModeEventArgs)
-        If e.Mode = PluginEx.Shared.Plugin.ModeEventArgs.Modes.Normal Then 'This is not the designer initializing
+        If e.Mode = PluginEx.Shared.Plugin.ModeEventArgs.Modes.UserAction Then 'The user loaded it
             Dim msg As New StringBuilder
             msg.Append("Thank you for Loading " & Name)
             msg.Append(ControlChars.NewLine)
@@ -30,8 +30,8 @@ Public Class MyPlug
 
             MsgBox(msg.ToString, , "OnLoad")
 
-            ' tb is hooked only in Normal mode, so the options button responds only outside the
-            ' designer.
+            ' tb is hooked only when the user loads the add-in, so only then does the options
+            ' button respond.
             tb = Me.ToolBar
         End If
 
@@ -43,7 +43,7 @@ Public Class MyPlug
         AddButtonToToolbar(tbbMyPlug, DirectCast(rm.GetObject("plug"), Icon).ToBitmap)
     End Sub
     Public Overrides Sub OnUnload(ByVal sender As Object, ByVal e As Plugin.ModeEventArgs)
-        If e.Mode = PluginEx.Shared.Plugin.ModeEventArgs.Modes.Normal Then 'This is not the designer unloading
+        If e.Mode = PluginEx.Shared.Plugin.ModeEventArgs.Modes.UserAction Then 'The user unloaded it
             MsgBox("The User Unloaded Me", , "OnUnload")
 
         End If
