@@ -15,7 +15,7 @@ Public Class MyPlug
     Public Overrides Sub OnShowOptions(ByVal sender As Object, ByVal e As System.EventArgs)
         Dim frm As New frmOptions(Me)
         frm.ShowDialog()
-
+        frm.Dispose()
     End Sub
     Public Overrides Sub OnLoad(ByVal sender As Object, ByVal e As Plugin.ModeEventArgs)
         If e.Mode = PluginEx.Shared.Plugin.ModeEventArgs.Modes.UserAction Then 'The user loaded it
