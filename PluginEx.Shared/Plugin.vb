@@ -52,17 +52,17 @@ Public MustInherit Class Plugin
     ''' index is needed.
     ''' </summary>
     Public Sub AddMenuItemToMenu(ByVal mnu As MenuItem, ByVal ParamArray ParentIndex() As Integer)
-        Dim ParntMenu As MenuItem = Nothing
+        Dim ParentMenu As MenuItem = Nothing
         Dim firstRun As Boolean = True
         For Each index As Integer In ParentIndex
             If firstRun Then
-                ParntMenu = _mainmenu.MenuItems(index)
+                ParentMenu = _mainmenu.MenuItems(index)
                 firstRun = False
             Else
-                ParntMenu = ParntMenu.MenuItems(index)
+                ParentMenu = ParentMenu.MenuItems(index)
             End If
         Next
-        ParntMenu.MenuItems.Add(mnu)
+        ParentMenu.MenuItems.Add(mnu)
     End Sub
     Public Sub AddMenuItemToMenu(ByVal mnu As MenuItem)
         _mainmenu.MenuItems.Add(mnu)
