@@ -52,7 +52,7 @@ Public Class MyPlug
     Public Overrides Sub OnTextChange(ByVal sender As Object, ByVal e As System.EventArgs)
         ' Start the search one keyword length before the caret so that a word just typed is found.
         ' For example, with the caret at 10 and "Keyword" (7), the search starts at 3.
-        pos = richtextbox.SelectionStart - Keyword.Length
+        pos = RichTextBox.SelectionStart - Keyword.Length
         If pos < 0 Then pos = 0
         If RichTextBox.Text.Length > 0 Then
             ChangeColor(Keyword, UseColor, RichTextBox, pos)
