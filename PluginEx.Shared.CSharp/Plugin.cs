@@ -29,7 +29,7 @@ namespace PluginEx.Shared
             // Uses _Name from the constructor, so a null or empty name gives a menu entry with no
             // text; clicking it calls OnShowOptions.
             myMenu = new MenuItem(_Name, new EventHandler(this.OnShowOptions));
-            ((MenuItem)Parent.MainMenu.MenuItems[Application.PluginMenuIndex]).MenuItems.Add(myMenu);
+            Parent.MainMenu.MenuItems[Application.PluginMenuIndex].MenuItems.Add(myMenu);
         }
         //Do not allow an instance of Plugin to be created unless
         //we have the name for the main menu
