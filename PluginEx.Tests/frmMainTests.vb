@@ -1,6 +1,6 @@
 Imports System.Reflection
 
-' One test a job of shared/JOBS.md (J1-J7), through frmMain as the program joins it.
+' Tests of the editor with its add-ins, through frmMain as the program joins them.
 Public Class frmMainTests
     Implements IDisposable
     Private ReadOnly frm As New frmMain
